@@ -320,6 +320,8 @@ Public Class Form1
 
         ' To close the program we just have to set "monitor_programs = False"
         monitor_programs = False
+        ' The tray icon goes before the Form: under Mono the program does not end when a shown one is disposed
+        NotifyIcon1.Visible = False
         ' Then close the Form
         Me.Close()
 

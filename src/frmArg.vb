@@ -1,0 +1,3 @@
+Public Class frmArg
+
+End Class
