@@ -42,11 +42,19 @@ Friend Class User
 
 End Class
 
-' Ends the processes and removes the files that a test made
+' Ends the processes and removes the files that a test made, and those that a failed one left
 Public MustInherit Class TestsWithFiles
     Implements IDisposable
 
+    Sub New()
+        Clean()
+    End Sub
+
     Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        Clean()
+    End Sub
+
+    Private Sub Clean()
         EndAll("napper", "napper64", "dozer", "tape")
         Environment.CurrentDirectory = Path.GetTempPath()
         If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
