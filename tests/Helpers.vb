@@ -78,6 +78,11 @@ Friend Module Helpers
         Return MyProject.Forms.Form1
     End Function
 
+    ' The texts of the list's rows, row after row
+    Friend Function Rows(ByVal form As ProcessAlive.Form1) As IEnumerable(Of String)
+        Return form.lv.Items.Cast(Of ListViewItem)().SelectMany(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))
+    End Function
+
     ' A copy of a native binary; under Mono its process is found by the copy's name
     Friend Function Copy(ByVal binary As String, ByVal name As String) As String
         Directory.CreateDirectory(Folder)

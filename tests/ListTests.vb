@@ -13,8 +13,7 @@ Public Class ListTests
             form.btnAdd.PerformClick()
         End Using
 
-        Assert.Equal({"napper.exe", napper, "none"}, form.lv.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))
-        Assert.Equal({"dozer.exe", dozer, "600"}, form.lv.Items(1).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))
+        Assert.Equal({"napper.exe", napper, "none", "dozer.exe", dozer, "600"}, Rows(form))
         form.Dispose()
     End Sub
 

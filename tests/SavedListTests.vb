@@ -24,7 +24,7 @@ Public Class SavedListTests
 
         Dim form As ProcessAlive.Form1 = ShowForm1()
 
-        Assert.Equal({"napper.exe", napper, "600", "dozer.exe", dozer, "none"}, form.lv.Items.Cast(Of ListViewItem)().SelectMany(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text)))
+        Assert.Equal({"napper.exe", napper, "600", "dozer.exe", dozer, "none"}, Rows(form))
         Assert.True(form.boxSaveList.Checked)
         Assert.Equal("700", ProcessAlive.My.MyProject.Forms.frmDelay.TextBox1.Text)
         form.Dispose()
