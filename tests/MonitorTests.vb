@@ -27,8 +27,7 @@ Public Class MonitorTests
 
     <Fact>
     Sub KeepProgramsRunningStartsThemAgain()
-        Dim tape As String = Copy("/usr/bin/script", "tape")
-        Environment.CurrentDirectory = Folder ' where script keeps its typescript
+        Dim tape As String = Copy("/usr/bin/xprop", "tape") ' started with no argument, it waits for a click
         ShowList()
         form.lv.Items.Add(New ListViewItem({"tape.exe", tape, "none"}))
 
