@@ -56,7 +56,6 @@ Public MustInherit Class TestsWithFiles
 
     Private Sub Clean()
         EndAll("napper", "napper64", "dozer", "tape")
-        Environment.CurrentDirectory = Path.GetTempPath()
         If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
         File.Delete(ListFile)
     End Sub
