@@ -48,6 +48,7 @@ Public Class Form1
 
             BackgroundWorker1.WorkerReportsProgress = False
             BackgroundWorker1.WorkerSupportsCancellation = True
+            monitor_programs = True
             BackgroundWorker1.RunWorkerAsync()
 
             btnProcess.Text = "Stop monitoring programs"
@@ -139,8 +140,8 @@ Public Class Form1
             Exit Sub
         End If
 
-        'Save programs to a file if user wants it
-        If boxSaveList.Checked Then
+        'Save programs to a file if user wants it, else remove the file, whose presence checks the box at the next start
+        If boxSaveList.Checked Or File.Exists(ApplicationDirectory & "\process_list.ini") Then
 
             'Automatically in the same directory as the program
             Dim program_file As String = ApplicationDirectory & "\process_list.ini"
@@ -152,8 +153,8 @@ Public Class Form1
                     File.Delete(program_file)
                 End If
 
-                'If there are no programs to save don't create a new file
-                If lv.Items.Count > 0 Then
+                'If there are no programs to save, or saving is off, don't create a new file
+                If lv.Items.Count > 0 And boxSaveList.Checked Then
                     Dim TextWrite As TextWriter = File.AppendText(program_file)
                     Dim counter As Integer = 0
 
@@ -177,6 +178,7 @@ Public Class Form1
                 End If
 
             Catch ex As Exception
+                MessageBox.Show("Couldn't save the list of programs: " & ex.Message)
             End Try
 
         End If
@@ -275,8 +277,8 @@ Public Class Form1
 
                 'Start keeping programs running automatically -> start via taskscheduler
                 If Arguments.Contains("/AUTO") Then
-                    ' Automatically start program monitoring
-                    btnProcess.PerformClick()
+                    ' Automatically start program monitoring; PerformClick is ignored while the form is not yet shown
+                    btnProcess_Click(btnProcess, EventArgs.Empty)
                     ' Hiding during Load does not last because the form is shown after Load, so
                     ' Form1_Shown reads this flag and hides it again.
                     hide_form = True
@@ -353,7 +355,9 @@ Public Class Form1
         Else
             Try
                 ' DeleteValue throws if the value or key is missing, and that is ignored here.
-                My.Computer.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True).DeleteValue("ProcessAlive")
+                Using runKey As RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
+                    runKey.DeleteValue("ProcessAlive")
+                End Using
             Catch ex As Exception
 
             End Try
@@ -381,9 +385,8 @@ Public Class Form1
 
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
 
-        ' The flag is set on the worker thread and cleared from the UI thread. The loop ends only
+        ' The flag is set and cleared from the UI thread. The loop ends only
         ' after the current pass and both sleeps finish.
-        monitor_programs = True
         While monitor_programs
             For Each p As Program In ProgramList
                 If Not p.ProcessRunning() Then

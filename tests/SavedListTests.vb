@@ -16,6 +16,12 @@ Public Class SavedListTests
         form.Close()
 
         Assert.Equal({"napper.exe{}" & napper & "^600", "dozer.exe{}" & dozer, "Delay=0"}, File.ReadAllLines(ListFile))
+
+        ' Unchecked, closing removes the file, which would check the box again at the next start
+        form = ShowForm1()
+        form.boxSaveList.Checked = False
+        form.Close()
+        Assert.False(File.Exists(ListFile))
     End Sub
 
     <Fact>
