@@ -140,11 +140,11 @@ Public Class Form1
             Exit Sub
         End If
 
-        'Save programs to a file if user wants it, else remove the file, whose presence checks the box at the next start
-        If boxSaveList.Checked Or File.Exists(ApplicationDirectory & "\process_list.ini") Then
+        'Automatically in the same directory as the program
+        Dim program_file As String = ApplicationDirectory & "\process_list.ini"
 
-            'Automatically in the same directory as the program
-            Dim program_file As String = ApplicationDirectory & "\process_list.ini"
+        'Save programs to a file if user wants it, else remove the file, whose presence checks the box at the next start
+        If boxSaveList.Checked Or File.Exists(program_file) Then
 
             Try
                 'Replace existing file by first flushing its content
