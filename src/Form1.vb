@@ -72,7 +72,7 @@ Public Class Form1
     ''' <summary>
     ''' Runs on the UI thread after DoWork returns, so the controls can be touched here.
     ''' </summary>
-    Private Sub AnalysisWorkersCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+    Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
 
         btnProcess.Text = "Keep Programs Running"
         btnAdd.Enabled = True
