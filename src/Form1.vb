@@ -393,7 +393,7 @@ Public Class Form1
                     ' Each start is wrapped on its own so that one failing program does not stop
                     ' checks of the others.
                     Try
-                        If p.DelagatedProcessRunning() Then
+                        If p.DelegatedProcessRunning() Then
                             Continue For
                         End If
 

@@ -37,13 +37,13 @@ Public Class Program
         End If
     End Function
     ' Delegated Process Running (64-bit version)
-    Public Function DelagatedProcessRunning() As Boolean
+    Public Function DelegatedProcessRunning() As Boolean
         ' The "64" is appended after stripping, so "tool.exe" matches a running "tool64", not
         ' "tool.exe64".
         If System.Diagnostics.Process.GetProcessesByName(fileProcess.Replace(".exe", "") & "64").Count <> 0 Then
-            DelagatedProcessRunning = True
+            DelegatedProcessRunning = True
         Else
-            DelagatedProcessRunning = False
+            DelegatedProcessRunning = False
         End If
     End Function
 End Class
