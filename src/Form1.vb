@@ -40,10 +40,7 @@ Public Class Form1
 
             'First we have to transform the items in the listview into a Program structure
             For Each i As ListViewItem In lv.Items
-                'Create a temporary program
-                Dim temp_program As New Program(i.SubItems(0).Text(), i.SubItems(1).Text(), i.SubItems(2).Text())
-                'Add the program to the list
-                ProgramList.Add(temp_program)
+                ProgramList.Add(New Program(i.SubItems(0).Text(), i.SubItems(1).Text(), i.SubItems(2).Text()))
             Next
 
             BackgroundWorker1.WorkerReportsProgress = False
@@ -109,9 +106,8 @@ Public Class Form1
 
             'Check if file was already added
             For Each i As ListViewItem In lv.Items
-                Dim st As String = i.SubItems(1).Text()
                 ' Duplicates are detected by exact full-path text.
-                If OpenFile.FileName = st Then
+                If OpenFile.FileName = i.SubItems(1).Text() Then
                     MessageBox.Show("You've already added the selected item.")
                     Exit Sub
                 End If
@@ -156,7 +152,6 @@ Public Class Form1
                 'If there are no programs to save, or saving is off, don't create a new file
                 If lv.Items.Count > 0 And boxSaveList.Checked Then
                     Dim TextWrite As TextWriter = File.AppendText(program_file)
-                    Dim counter As Integer = 0
 
                     For Each lvi As ListViewItem In lv.Items
                         Dim program_name As String = lvi.SubItems(0).Text()
@@ -170,7 +165,6 @@ Public Class Form1
                         Else
                             TextWrite.WriteLine(program_name & "{}" & program_path & "^" & arg)
                         End If
-                        counter += 1
                     Next
                     ' The Delay line is written last, but the loader accepts it on any line.
                     TextWrite.WriteLine("Delay=" & time_delay_milliseconds)
@@ -222,7 +216,7 @@ Public Class Form1
 
                 Do While objReader.Peek() > -1
                     ' Read a line from the file
-                    sLine = objReader.ReadLine().ToString
+                    sLine = objReader.ReadLine()
                     'sLine = name{}path or name{}path^argument
 
                     'Check for change of update delay
@@ -246,8 +240,7 @@ Public Class Form1
                     If sLine.Contains("^") Then
                         ' The substring starts at the last "^" and includes it, so
                         ' "app.exe{}C:\a.exe^-x" yields "^-x" and then "-x".
-                        Dim arg_temp As String = sLine.Substring(sLine.LastIndexOf("^", sLine.Length - 1))
-                        lvArray(2) = arg_temp.Replace("^", "")
+                        lvArray(2) = sLine.Substring(sLine.LastIndexOf("^", sLine.Length - 1)).Replace("^", "")
                     Else
                         lvArray(2) = "none"
                     End If
